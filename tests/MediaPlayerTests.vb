@@ -59,4 +59,12 @@ Public Class MediaPlayerTests
         Dim plugin = GetType(Media_Player.MediaPlayer).GetCustomAttributes(GetType(WindowsLive.Writer.Api.WriterPluginAttribute), False)(0)
         Assert.NotNull(GetType(Media_Player.MediaPlayer).Assembly.GetManifestResourceStream(plugin.ImagePath))
     End Sub
+
+    <Fact>
+    Public Sub ProgramOpensForm1AndEndsOnOK()
+        Dim shown As Type = Nothing
+        OnDialog(Sub(form) shown = form.GetType())
+        GetType(Media_Player.MediaPlayer).Assembly.EntryPoint.Invoke(Nothing, {New String() {}})
+        Assert.Equal(GetType(Media_Player.Form1), shown)
+    End Sub
 End Class
