@@ -2,7 +2,7 @@
 
 Public Class MediaPlayerTests
     ''' <summary>Once the dialog is open and idle, lets fill set its fields, then clicks its OK button.</summary>
-    Friend Shared Sub OnDialog(ByVal fill As Action(Of Form))
+    Private Shared Sub OnDialog(ByVal fill As Action(Of Form))
         Dim handler As EventHandler = Nothing
         handler = Sub(sender, e)
                       If Application.OpenForms.Count = 0 Then Return
