@@ -10,7 +10,7 @@ Public Class Form1
     Friend CheckBoxAutoPlayYES As New CheckBox With {.Name = "CheckBoxAutoPlayYES", .Text = "Auto play"}
     Friend CheckBoxCenterMP3Player As New CheckBox With {.Name = "CheckBoxCenterMP3Player", .Text = "Center the player"}
     Friend CheckBoxDownloadLinkYES As New CheckBox With {.Name = "CheckBoxDownloadLinkYES", .Text = "Download link"}
-    Friend ButtonOK As New Button With {.Name = "ButtonOK", .Text = "OK"}
+    Friend ButtonOK As New Button With {.Name = "ButtonOK", .Text = "OK", .DialogResult = DialogResult.OK}
 
     Public Sub New()
         Text = "Media Player"

@@ -12,18 +12,18 @@ Public Class MediaPlayer
     Inherits ContentSource
     ''' <summary>
     ''' Shows Form1 modally and builds the post's player HTML from its fields; OK is returned once
-    ''' the HTML has been built.
+    ''' the HTML has been built; a dialog closed without OK inserts nothing.
     ''' </summary>
     Public Overrides Function CreateContent(ByVal dialogOwner As System.Windows.Forms.IWin32Window, ByRef newContent As String) As System.Windows.Forms.DialogResult
-        Dim vDialog As New Form1()
+        Using vDialog As New Form1()
         Dim res As DialogResult = vDialog.ShowDialog()
 
         ' An empty URL produces no inserted content.
         If vDialog.TextBoxURL.Text = "" Then
-            If vDialog.Visible Then
+            If res = DialogResult.OK Then
                 MsgBox("Please Enter a URL", MsgBoxStyle.OkOnly, "Media Player")
             End If
-        Else
+        ElseIf res = DialogResult.OK Then
             Try
                 Dim WHY As String
                 Dim MUST As Boolean
@@ -96,6 +96,7 @@ Public Class MediaPlayer
             End Try
 
         End If
+        End Using
 
     End Function
 End Class

@@ -1,15 +1,15 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class MediaPlayerTests
-    ''' <summary>Once the dialog is open and idle, lets fill set its fields, then clicks its OK button.</summary>
-    Private Shared Sub OnDialog(ByVal fill As Action(Of Form))
+    ''' <summary>Once a dialog is open and idle, lets fill set its fields, then clicks its OK button, or closes it when ok is False.</summary>
+    Private Shared Sub OnDialog(ByVal fill As Action(Of Form), Optional ByVal ok As Boolean = True)
         Dim handler As EventHandler = Nothing
         handler = Sub(sender, e)
                       If Application.OpenForms.Count = 0 Then Return
                       RemoveHandler Application.Idle, handler
                       Dim form As Form = Application.OpenForms(0)
-                      fill(form)
-                      CType(form.Controls.Find("ButtonOK", True)(0), Button).PerformClick()
+                      fill?.Invoke(form)
+                      If ok Then CType(form.Controls.Find("ButtonOK", True)(0), Button).PerformClick() Else form.Close()
                   End Sub
         AddHandler Application.Idle, handler
     End Sub
@@ -48,9 +48,13 @@ Public Class MediaPlayerTests
     End Sub
 
     <Fact>
-    Public Sub EmptyUrlInsertsNothing()
+    Public Sub EmptyUrlOrNoOKInsertsNothing()
         Dim content As String = Nothing
-        Assert.Equal(DialogResult.None, Insert("", True, content))
+        ' OK with the URL empty, then the warning that follows is closed.
+        OnDialog(Sub(form) OnDialog(Nothing, False))
+        Assert.Equal(DialogResult.None, New Media_Player.MediaPlayer().CreateContent(Nothing, content))
+        OnDialog(Sub(form) form.Controls.Find("TextBoxURL", True)(0).Text = "http://m/a.mp3", False)
+        Assert.Equal(DialogResult.None, New Media_Player.MediaPlayer().CreateContent(Nothing, content))
         Assert.Null(content)
     End Sub
 
