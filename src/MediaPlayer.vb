@@ -28,7 +28,6 @@ Public Class MediaPlayer
                 Dim WHY As String
                 Dim MUST As Boolean
                 Dim WHY2 As String
-                Dim WHY3 As String
                 Dim URL As String
                 Dim width As String
                 Dim height As String
@@ -67,7 +66,6 @@ Public Class MediaPlayer
                     DownloadLink = ""
                 End If
 
-                WHY3 = WHY
                 Dim WHY4 As String = "<object id=""MediaPlayer""  width=""" & width & """ height=""" & height & """ classid=""CLSID:6BF52A52-394A-11d3-B153-00C04F79FAA6"""
                 Dim WHY5 As String = "codebase = ""http://activex.microsoft.com/activex/controls/mplayer/en/nsmp2inf.cab#Version=5,1,52,701"""
                 Dim WHY6 As String = "standby = ""Loading Microsoft Windows Media Player components..."""
@@ -82,13 +80,9 @@ Public Class MediaPlayer
                 Dim WHY13 As String = "</embed>"
                 Dim WHY14 As String = "</object>"
 
-
-                Dim WHY15 As String = WHY2
-
-
                 ' Order matters: the download link sits before the closing centre tag, so it is
                 ' centred along with the player.
-                newContent = WHY3 & WHY4 & WHY5 & WHY6 & WHY7 & WHY8 & WHY9 & WHY10 & WHY11 & WHY12 & WHY13 & WHY14 & DownloadLink & WHY15
+                newContent = WHY & WHY4 & WHY5 & WHY6 & WHY7 & WHY8 & WHY9 & WHY10 & WHY11 & WHY12 & WHY13 & WHY14 & DownloadLink & WHY2
 
                 Return System.Windows.Forms.DialogResult.OK
             Catch ex As Exception
