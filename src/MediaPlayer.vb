@@ -25,9 +25,9 @@ Public Class MediaPlayer
             End If
         ElseIf res = DialogResult.OK Then
             Try
-                Dim WHY As String
-                Dim MUST As Boolean
-                Dim WHY2 As String
+                Dim CenterStart As String
+                Dim AutoStart As Boolean
+                Dim CenterEnd As String
                 Dim URL As String
                 Dim width As String
                 Dim height As String
@@ -36,25 +36,25 @@ Public Class MediaPlayer
                 URL = vDialog.TextBoxURL.Text
 
                 If vDialog.CheckBoxAutoPlayYES.Checked Then
-                    ' MUST is a Boolean, so these strings convert to True/False and are written
+                    ' AutoStart is a Boolean, so these strings convert to True/False and are written
                     ' back as "True"/"False" in the AutoStart attributes.
-                    MUST = "True"
+                    AutoStart = "True"
                 Else
-                    MUST = "False"
+                    AutoStart = "False"
                 End If
 
                 If vDialog.CheckBoxCenterMP3Player.Checked Then
-                    WHY = "<center>"
+                    CenterStart = "<center>"
                 Else
-                    WHY = ""
+                    CenterStart = ""
                 End If
 
                 ' Both centre tags follow the same checkbox, so they always appear as a pair or
                 ' not at all.
                 If vDialog.CheckBoxCenterMP3Player.Checked Then
-                    WHY2 = "</center>"
+                    CenterEnd = "</center>"
                 Else
-                    WHY2 = ""
+                    CenterEnd = ""
                 End If
 
                 width = vDialog.TextBoxWidth.Text
@@ -66,23 +66,23 @@ Public Class MediaPlayer
                     DownloadLink = ""
                 End If
 
-                Dim WHY4 As String = "<object id=""MediaPlayer""  width=""" & width & """ height=""" & height & """ classid=""CLSID:6BF52A52-394A-11d3-B153-00C04F79FAA6"""
-                Dim WHY5 As String = "codebase = ""http://activex.microsoft.com/activex/controls/mplayer/en/nsmp2inf.cab#Version=5,1,52,701"""
-                Dim WHY6 As String = "standby = ""Loading Microsoft Windows Media Player components..."""
-                Dim WHY7 As String = "type=""application/x-oleobject"">"
-                Dim WHY8 As String = "<param name=""URL"" value=""" & URL & """>"
-                Dim WHY9 As String = "<param name=""showcontrols"" value=""true"">"
-                Dim WHY10 As String = "<param name=""stretchtofit"" value=""true"">"
-                Dim WHY11 As String = "<PARAM NAME=""AutoStart"" VALUE=""" & MUST & """>"
+                Dim ObjectStart As String = "<object id=""MediaPlayer""  width=""" & width & """ height=""" & height & """ classid=""CLSID:6BF52A52-394A-11d3-B153-00C04F79FAA6"""
+                Dim Codebase As String = "codebase = ""http://activex.microsoft.com/activex/controls/mplayer/en/nsmp2inf.cab#Version=5,1,52,701"""
+                Dim Standby As String = "standby = ""Loading Microsoft Windows Media Player components..."""
+                Dim ObjectType As String = "type=""application/x-oleobject"">"
+                Dim ParamURL As String = "<param name=""URL"" value=""" & URL & """>"
+                Dim ParamShowControls As String = "<param name=""showcontrols"" value=""true"">"
+                Dim ParamStretchToFit As String = "<param name=""stretchtofit"" value=""true"">"
+                Dim ParamAutoStart As String = "<PARAM NAME=""AutoStart"" VALUE=""" & AutoStart & """>"
                 ' The embed nested in the object is the fallback player; it repeats the size, URL
                 ' and autostart values so both paths behave alike.
-                Dim WHY12 As String = "<embed width=""" & width & """ height=""" & height & """ src=""" & URL & """ showcontrols=""true"" stretchtofit=""true"" pluginspage=""http://www.microsoft.com/Windows/MediaPlayer/"" name=""MediaPlayer"" autostart=""" & MUST & """ EnablePositionControls=""false"" ShowPositionControls=""true"" type=""application/x-mplayer2"">"
-                Dim WHY13 As String = "</embed>"
-                Dim WHY14 As String = "</object>"
+                Dim EmbedStart As String = "<embed width=""" & width & """ height=""" & height & """ src=""" & URL & """ showcontrols=""true"" stretchtofit=""true"" pluginspage=""http://www.microsoft.com/Windows/MediaPlayer/"" name=""MediaPlayer"" autostart=""" & AutoStart & """ EnablePositionControls=""false"" ShowPositionControls=""true"" type=""application/x-mplayer2"">"
+                Dim EmbedEnd As String = "</embed>"
+                Dim ObjectEnd As String = "</object>"
 
                 ' Order matters: the download link sits before the closing centre tag, so it is
                 ' centred along with the player.
-                newContent = WHY & WHY4 & WHY5 & WHY6 & WHY7 & WHY8 & WHY9 & WHY10 & WHY11 & WHY12 & WHY13 & WHY14 & DownloadLink & WHY2
+                newContent = CenterStart & ObjectStart & Codebase & Standby & ObjectType & ParamURL & ParamShowControls & ParamStretchToFit & ParamAutoStart & EmbedStart & EmbedEnd & ObjectEnd & DownloadLink & CenterEnd
 
                 Return System.Windows.Forms.DialogResult.OK
             Catch ex As Exception
