@@ -36,11 +36,11 @@ Public Class MediaPlayer
                 URL = vDialog.TextBoxURL.Text
 
                 If vDialog.CheckBoxAutoPlayYES.Checked Then
-                    ' AutoStart is a Boolean, so these strings convert to True/False and are written
+                    ' AutoStart is a Boolean, which the HTML below writes
                     ' back as "True"/"False" in the AutoStart attributes.
-                    AutoStart = "True"
+                    AutoStart = True
                 Else
-                    AutoStart = "False"
+                    AutoStart = False
                 End If
 
                 If vDialog.CheckBoxCenterMP3Player.Checked Then
